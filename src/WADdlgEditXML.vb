@@ -70,7 +70,7 @@ Public Class WADdlgEditXML
         mSnippetTextSetByMe = True
 
         If txtXML.Text = String.Empty Then
-            txtXML.Text = WADR3Text.WADText("733", "734", "Copy or enter your xml-fragement here ...")
+            txtXML.Text = WADR3Text.WADText("734", "Copy or enter your xml-fragement here ...")
         End If
 
         ' The sample button is shown only when sample text was supplied. Nothing is treated as
@@ -297,16 +297,16 @@ Public Class WADdlgEditXML
             Return False
         End Try
 
-        ' Assign XSD mappings
-        Dim NamespaceMap As Collections.Hashtable = New Collections.Hashtable()
-        ' Maps the namespace to the schema source. MyXMLResolver looks URIs up in this map.
-        NamespaceMap.Add(iNamespace, iXSDSource)
-
         ' A schema source that is empty, Nothing (which equals String.Empty in VB) or shorter than
         ' 5 characters counts as absent. In that case a well-formed document is enough.
         If iXSDSource = String.Empty OrElse iXSDSource.Length < 5 Then
             Return True
         End If
+
+        ' Assign XSD mappings
+        Dim NamespaceMap As Collections.Hashtable = New Collections.Hashtable()
+        ' Maps the namespace to the schema source. MyXMLResolver looks URIs up in this map.
+        NamespaceMap.Add(iNamespace, iXSDSource)
 
         Dim xmlFragmentString As IO.Stream = StringStream(iPotentialXML)
         Dim fragmentReader As XmlValidatingReader = _
@@ -347,8 +347,10 @@ Public Class WADdlgEditXML
             Message.MsgBox(excorex.Message, MsgBoxStyle.OkOnly, Nothing)
         End Try
 
-        ' The error count starts again from zero for each validation.
+        ' The error count starts again from zero for each validation. ValidationEvent appends
+        ' its lines to the "No Error" placeholder, and they become the result's message.
         mErrCount = 0
+        txtXMLErr.Text = myRes.Message
         ' Implement the ValidationEventHandler 
         Try
 
@@ -359,7 +361,8 @@ Public Class WADdlgEditXML
             While fragmentReader.Read()
             End While
             xmlFragmentString.Close()
-            Return True
+            myRes.Message = txtXMLErr.Text
+            Return mErrCount = 0
 
         Catch exor As XmlException
             ' Catch any Exception and show the error Message 
