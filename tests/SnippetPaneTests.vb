@@ -33,6 +33,12 @@ Public Class SnippetPaneTests
         Return String.Join(",", iSnippets.SNIPPETS.Rows.Cast(Of TDTSSNIPPETS.SNIPPETSRow).Select(Function(r As TDTSSNIPPETS.SNIPPETSRow) r.NAME))
     End Function
 
+    Private Shared Function SavedNames() As String
+        Dim mySaved As New TDTSSNIPPETS
+        mySaved.ReadXml(UserSnippets)
+        Return Names(mySaved)
+    End Function
+
     <Fact>
     Public Sub LoadReadsTheUserFileAndGivesEachIconNameOneIndexAndEachStoredImageItsOwn()
         Dim myData As New TDTSSNIPPETS
@@ -123,9 +129,7 @@ Public Class SnippetPaneTests
         myPane.mnuDELETE.PerformClick()
 
         Assert.Equal(2, myOther.dtvSNIPPETS.Count)
-        Dim mySaved As New TDTSSNIPPETS
-        mySaved.ReadXml(UserSnippets)
-        Assert.Equal("Data provider,Selection list", Names(mySaved))
+        Assert.Equal("Data provider,Selection list", SavedNames())
         Assert.Equal("*", myPane.cmbGROUP.Text)
     End Sub
 
@@ -154,9 +158,7 @@ Public Class SnippetPaneTests
         Assert.Equal({&HFF, &HD8}, myAdded.IMGDATA.Take(2).Select(Function(b) CInt(b)))
         Assert.True(myAdded.IMGINDEX >= 0)
         Assert.Equal(4, NewPane().dtvSNIPPETS.Count)
-        Dim mySaved As New TDTSSNIPPETS
-        mySaved.ReadXml(UserSnippets)
-        Assert.Equal("Data provider,Filter value,Selection list,My item", Names(mySaved))
+        Assert.Equal("Data provider,Filter value,Selection list,My item", SavedNames())
 
         myPane.btnADD.PerformClick()
         myDialog.Close()

@@ -56,10 +56,11 @@ Namespace Global.com.sap.bi.et.wad.ui.Forms
         End Sub
 
         Private Sub List_ListChanged(ByVal sender As Object, ByVal e As ListChangedEventArgs)
-            If (mList.Count = 0) <> mLetGo Then
-                mLetGo = Not mLetGo
+            Dim myEmpty As Boolean = mList.Count = 0
+            If myEmpty <> mLetGo Then
+                mLetGo = myEmpty
                 mOwnChange = True
-                DataSource = If(mLetGo, Nothing, mList)
+                DataSource = If(myEmpty, Nothing, mList)
                 mOwnChange = False
             End If
         End Sub
