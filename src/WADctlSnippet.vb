@@ -98,11 +98,19 @@ Public Class WADctlSnippet
         MakeFilter()
     End Sub
     Private Sub MakeFilter()
-        ' Single quotes are doubled so user text cannot end the filter string literal early.
         ' The trailing * makes the name text a prefix match, and a group of "*" matches every
         ' group. For example, group "*" and text "ab" give GROUP LIKE '*' and NAME LIKE'ab*'.
-        dtvSNIPPETS.RowFilter = "GROUP LIKE '" & cmbGROUP.Text.Replace("'", "''") & "' and NAME LIKE'" & txtNAMEFILTER.Text.Replace("'", "''") & "*'"
+        dtvSNIPPETS.RowFilter = "GROUP LIKE '" & LikeText(cmbGROUP.Text) & "' and NAME LIKE'" & LikeText(txtNAMEFILTER.Text) & "*'"
     End Sub
+
+    ''' <summary>
+    ''' Single quotes are doubled so user text cannot end the filter string literal early. LIKE
+    ''' takes wildcards only at the ends, so brackets and a * or % between other characters are
+    ''' bracketed to match as text. For example, "*a*b[" gives "*a[*]b[[]".
+    ''' </summary>
+    Private Shared Function LikeText(ByVal iText As String) As String
+        Return System.Text.RegularExpressions.Regex.Replace(iText.Replace("'", "''"), "(?s)[\[\]]|(?<=[^*%].*)[*%](?=.*[^*%])", "[$0]")
+    End Function
     ''' <summary>
     ''' Runs once, before the first use of the class. The user copy is read first, then the copy
     ''' next to the entry assembly. If both fail, only the "*" group is added so the group list

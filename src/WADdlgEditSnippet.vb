@@ -43,7 +43,7 @@ Public Class WADdlgEditSnippet
             ' The picked image is always stored as JPEG, whatever its file format.
             CType(btnIMG.Tag, System.Drawing.Bitmap).Save(lStream, System.Drawing.Imaging.ImageFormat.Jpeg)
             lStream.Close()
-            sp.IMGDATA = lStream.GetBuffer
+            sp.IMGDATA = lStream.ToArray
             sp.IMGINDEX = WADctlSnippet.GetImageListIndex(sp.IMGDATA)
         End If
         sp.NAME = txtNAME.Text
@@ -156,8 +156,11 @@ Public Class WADdlgEditSnippet
             End Try
 
             If Not mBMP Is Nothing Then
+                Dim lOld As Object = Me.btnIMG.Tag
                 Me.btnIMG.Tag = mBMP
                 btnIMG.Image = mBMP
+                ' The image picked before keeps its file open until it is disposed.
+                If Not lOld Is Nothing Then CType(lOld, System.Drawing.Bitmap).Dispose()
             End If
         End If
     End Sub

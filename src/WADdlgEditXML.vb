@@ -347,9 +347,12 @@ Public Class WADdlgEditXML
             Message.MsgBox(excorex.Message, MsgBoxStyle.OkOnly, Nothing)
         End Try
 
-        ' The error count starts again from zero for each validation. ValidationEvent appends
-        ' its lines to the "No Error" placeholder, and they become the result's message.
+        ' The error and warning counts and the error position start again for each validation.
+        ' ValidationEvent appends its lines to the "No Error" placeholder, and they become the
+        ' result's message; the position ExtractErr finds becomes the result's position.
         mErrCount = 0
+        mWarnCount = 0
+        mLineErrPos = -1
         txtXMLErr.Text = myRes.Message
         ' Implement the ValidationEventHandler 
         Try
@@ -362,6 +365,8 @@ Public Class WADdlgEditXML
             End While
             xmlFragmentString.Close()
             myRes.Message = txtXMLErr.Text
+            myRes.eLinePosition = mLineErrPos
+            myRes.eLineNumber = mErrLine
             Return mErrCount = 0
 
         Catch exor As XmlException
@@ -378,6 +383,8 @@ Public Class WADdlgEditXML
         Catch exor As Exception
             ' Catch any Exception and show the error Message 
             Console.WriteLine("Exception: {0} ", exor.ToString())
+            myRes.Message = "Message:" & exor.Message & vbCrLf &
+                "Source: " & exor.Source & vbCrLf
             GoTo either
         End Try
 
@@ -529,8 +536,8 @@ either:
 
     End Sub
     ''' <summary>
-    ''' Resolves a URI found in the map by opening the mapped value as a read-only file. Any other
-    ''' URI is returned as it is.
+    ''' Resolves a URI found in the map to a stream of the mapped schema text. Any other URI is
+    ''' returned as it is.
     ''' </summary>
     Public Class MyXMLResolver
         Inherits XmlResolver
@@ -546,7 +553,7 @@ either:
         Public Overrides Function GetEntity(ByVal absoluteUri As Uri, ByVal role As String, ByVal ofObjectToReturn As Type) As Object
             absoluteUri.ToString()
             If mMap.ContainsKey(absoluteUri.ToString) Then
-                Return New IO.FileStream(CStr(mMap(absoluteUri.ToString)), FileMode.Open, FileAccess.Read, FileShare.Read)
+                Return New IO.MemoryStream(System.Text.Encoding.UTF8.GetBytes(CStr(mMap(absoluteUri.ToString))))
             Else
                 Return absoluteUri
             End If

@@ -52,7 +52,8 @@ Public Class WADdtgReadOnlyTextColumnStyle
                                  ByVal [readOnly] As Boolean, _
                                  ByVal instantText As String, _
                                  ByVal cellIsVisible As Boolean)
-        Dim strval As String = GetColumnValueAtRow(source, rowNum)
+        ' Convert.ToString gives "" for DBNull, which a plain conversion to String cannot take.
+        Dim strval As String = Convert.ToString(GetColumnValueAtRow(source, rowNum))
     End Sub
 
     Protected Overrides Function GetMinimumHeight() As Integer

@@ -10,7 +10,7 @@ Public Class ColumnStyleTests
 
     ''' <summary>
     ''' A grid like the pane's: the cursor on row 0, which shows image 0 as row 1 does; row 2
-    ''' holds DBNull and row 3 an index one past the end of the image list.
+    ''' holds DBNull in both columns and row 3 an index one past the end of the image list.
     ''' </summary>
     Public Sub New()
         Dim myTable As New DataTable("ROWS")
@@ -18,7 +18,7 @@ Public Class ColumnStyleTests
         myTable.Columns.Add("IMG", GetType(Integer))
         myTable.Rows.Add("a", 0)
         myTable.Rows.Add("b", 0)
-        myTable.Rows.Add("c", DBNull.Value)
+        myTable.Rows.Add(DBNull.Value, DBNull.Value)
         myTable.Rows.Add("d", 1)
         mImages.Images.Add(SolidImage(Color.Red))
         mImage.ImageList = mImages
@@ -46,6 +46,13 @@ Public Class ColumnStyleTests
         Assert.True(SameColor(Color.GreenYellow, CellColor(myLit, mGrid, 0, 0)))
         Assert.True(SameColor(Color.Silver, CellColor(myUnlit, mGrid, 0, 0)))
         Assert.True(SameColor(Color.WhiteSmoke, CellColor(myLit, mGrid, 1, 0)))
+    End Sub
+
+    <Fact>
+    Public Sub TextColumnEditsACellThatHoldsDBNull()
+        mGrid.Focus()
+        mGrid.CurrentCell = New DataGridCell(2, 0)
+        Assert.Equal(2, mGrid.CurrentRowIndex)
     End Sub
 
     <Fact>

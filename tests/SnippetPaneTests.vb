@@ -91,7 +91,7 @@ Public Class SnippetPaneTests
     End Sub
 
     <Fact>
-    Public Sub GroupAndNamePrefixNarrowTheList()
+    Public Sub GroupAndNamePrefixNarrowTheListAndTakeBracketsAndInnerWildcardsAsText()
         Dim myPane As WADctlSnippet = NewPane()
         Assert.Equal(3, myPane.dtvSNIPPETS.Count)
 
@@ -105,6 +105,12 @@ Public Class SnippetPaneTests
         myPane.cmbGROUP.SelectedIndex = 0
         myPane.txtNAMEFILTER.Text = "S"
         Assert.Equal("Selection list", myPane.dtvSNIPPETS(0)("NAME"))
+        myPane.txtNAMEFILTER.Text = "Se*l["
+        Assert.Equal(0, myPane.dtvSNIPPETS.Count)
+        WADctlSnippet.AddGroup("X[")
+        myPane.cmbGROUP.SelectedIndex = 3
+        Assert.Equal(0, myPane.dtvSNIPPETS.Count)
+        myPane.cmbGROUP.SelectedIndex = 0
         myPane.txtNAMEFILTER.Text = "*"
         myPane.dtgSNIPPET.CurrentRowIndex = 2
         Assert.Equal(2, myPane.dtgSNIPPET.CurrentRowIndex)
