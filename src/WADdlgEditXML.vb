@@ -251,7 +251,7 @@ Public Class WADdlgEditXML
 
     End Function
 
-    Private Function StringStream(ByVal iString As String) As IO.Stream
+    Private Shared Function StringStream(ByVal iString As String) As IO.Stream
         ' Three times the length is a fare guess for the byte length - this may be changed 
         Dim eStream As New IO.MemoryStream(iString.Length * 3)
         Dim proxyStream As New IO.StreamWriter(eStream, System.Text.Encoding.UTF8)
@@ -553,7 +553,7 @@ either:
         Public Overrides Function GetEntity(ByVal absoluteUri As Uri, ByVal role As String, ByVal ofObjectToReturn As Type) As Object
             absoluteUri.ToString()
             If mMap.ContainsKey(absoluteUri.ToString) Then
-                Return New IO.MemoryStream(System.Text.Encoding.UTF8.GetBytes(CStr(mMap(absoluteUri.ToString))))
+                Return StringStream(CStr(mMap(absoluteUri.ToString)))
             Else
                 Return absoluteUri
             End If
