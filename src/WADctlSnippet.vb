@@ -152,11 +152,10 @@ Public Class WADctlSnippet
         If iSAPIconName = String.Empty Then
             Return -1
         ElseIf sImgListNames.ContainsKey(iSAPIconName) Then
-            Return CInt(Integer.Parse(sImgListNames.Item(iSAPIconName)))
+            Return CInt(sImgListNames.Item(iSAPIconName))
         Else
             'Bild ist neu
             Try
-                Dim myImgMS As New System.IO.MemoryStream
                 Dim myimg As Drawing.Image = BExImageServices.SAPIcon(iSAPIconName, -1)
 
                 'Add image to image list including name
