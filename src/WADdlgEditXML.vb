@@ -57,13 +57,13 @@ Public Class WADdlgEditXML
 
 #Region "Form Handling"
 
-    Private Sub WADfrmSnippet_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
+    Private Sub WADdlgEditXML_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         ' A close without a button result counts as Cancel, so callers only need to test for OK.
         If DialogResult = DialogResult.None Then DialogResult = DialogResult.Cancel
 
     End Sub
 
-    Private Sub WADfrmSnippet_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub WADdlgEditXML_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         ' The placeholder is assigned while the flag is set, so it is not validated. The handler
         ' is then called directly once, which sets the OK button and status bar for the starting
         ' text.
@@ -92,7 +92,7 @@ Public Class WADdlgEditXML
         Me.Text = WADR3Text.WADText("914", "XML Editor")
     End Sub
 
-    Private Sub WADfrmSnippet_Visible(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
+    Private Sub WADdlgEditXML_Visible(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
     End Sub
 
 #End Region
@@ -314,7 +314,6 @@ Public Class WADdlgEditXML
                                     XmlNodeType.Document, _
                                     New XmlParserContext(Nothing, Nothing, Nothing, XmlSpace.Preserve))
 
-        fragmentReader.XmlResolver = New MyXMLResolver(NamespaceMap)
         fragmentReader.ValidationType = ValidationType.Schema
         fragmentReader.XmlResolver = New MyXMLResolver(NamespaceMap)
 
@@ -551,7 +550,6 @@ either:
         End Property
 
         Public Overrides Function GetEntity(ByVal absoluteUri As Uri, ByVal role As String, ByVal ofObjectToReturn As Type) As Object
-            absoluteUri.ToString()
             If mMap.ContainsKey(absoluteUri.ToString) Then
                 Return StringStream(CStr(mMap(absoluteUri.ToString)))
             Else
