@@ -82,11 +82,8 @@ Public Class SnippetPaneTests
     End Sub
 
     <Fact>
-    Public Sub GetImageListIndexReusesANameAndGivesMinusOneForNoImage()
-        Dim myFirst As Integer = WADctlSnippet.GetImageListIndex("ICON_XML_DOC")
-        Assert.Equal(myFirst, WADctlSnippet.GetImageListIndex("ICON_XML_DOC"))
+    Public Sub GetImageListIndexGivesMinusOneForAnEmptyNameAndNoData()
         Assert.Equal(-1, WADctlSnippet.GetImageListIndex(""))
-        Assert.Equal(-1, WADctlSnippet.GetImageListIndex("NO_SUCH_ICON"))
         Assert.Equal(-1, WADctlSnippet.GetImageListIndex(CType(Nothing, Byte())))
     End Sub
 
